@@ -65,7 +65,7 @@ Public Class COM
     ''' <param name="Symbol">Ticker symbol to lookup</param>
     ''' <returns>String representing value or empty string is unable to determine</returns>
     Public Function GetValueAsString(ByVal ValueName As String, ByVal Symbol As String) As String
-        Tracing.TraceLog(TraceLevel.Info, , ValueName, Symbol)
+        Tracing.TraceLog(TraceLevel.Info, "", ValueName, Symbol)
 
         Dim RetVal As String
 
@@ -92,7 +92,7 @@ Public Class COM
     ''' <param name="Symbol">Ticker symbol to lookup</param>
     ''' <returns>String representing value or empty string is unable to determine</returns>
     Public Function GetQuality(ByVal ValueName As String, ByVal Symbol As String) As String
-        Tracing.TraceLog(TraceLevel.Info, , ValueName, Symbol)
+        Tracing.TraceLog(TraceLevel.Info, "", ValueName, Symbol)
 
         Dim RetVal As Nullable(Of Single)
         Try
@@ -138,7 +138,7 @@ Public Class COM
     End Function
 
     Private Function GetCachedSecurity(ByVal Symbol As String) As Security
-        Tracing.TraceLog(TraceLevel.Info, , Symbol)
+        Tracing.TraceLog(TraceLevel.Info, "", Symbol)
 
         ' HttpRuntime.Cache works without a web host and is shared by every COM instance in the
         ' process.

@@ -18,7 +18,7 @@ Public Class Calculator
     Private WithEvents _Evaluator As New Evaluator
 
     Sub New()
-        Dim MyConnection As OleDb.OleDbConnection
+        Dim MyConnection As OleDbConnection
         MyConnection = Util.OpenDB
 
         Dim MyCommand As String
@@ -26,8 +26,8 @@ Public Class Calculator
         ' formulas read Values through GetVariable, so a formula can use this pass's results only
         ' for lower CalcOrder.
         MyCommand = "SELECT CalcOrder, ResultValueName, Calculation FROM Calculations ORDER BY CalcOrder "
-        Dim MyAdaptor As OleDb.OleDbDataAdapter
-        MyAdaptor = New OleDb.OleDbDataAdapter(MyCommand, MyConnection)
+        Dim MyAdaptor As OleDbDataAdapter
+        MyAdaptor = New OleDbDataAdapter(MyCommand, MyConnection)
         MyAdaptor.Fill(_Calcs)
         MyConnection.Close()
 
@@ -209,7 +209,7 @@ Public Class Calculator
     ''' slashes, so a value named A(1)/B is written A{1}\B.
     ''' </summary>
     Private Sub Evaluator_GetVariable(ByVal Name As String, ByRef Value As Object) Handles _Evaluator.GetVariable
-        Tracing.TraceLog(TraceLevel.Info, , Name)
+        Tracing.TraceLog(TraceLevel.Info, "", Name)
         Dim TmpVal As String
 
         ' Reset the Value

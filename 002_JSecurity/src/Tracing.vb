@@ -6,7 +6,7 @@ Imports System.Diagnostics
 ''' Log lines go through Trace.WriteLine only when the message level is at or below mySwitch.Level.
 ''' Error=1 is below Verbose=4, so a higher switch setting logs more.
 ''' </summary>
-Module Tracing
+Public Module Tracing
 
     Public mySwitch As New TraceSwitch("JSecurity", _
        "JSecurity DLL")

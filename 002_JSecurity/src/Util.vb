@@ -18,9 +18,7 @@ Module Util
         Dim myDLLDirectory As String = [Assembly].GetExecutingAssembly.CodeBase
         TraceLog(TraceLevel.Verbose, "ExecutingAssembly " & myDLLDirectory)
 
-        myDLLDirectory = myDLLDirectory.ToUpper
-        myDLLDirectory = Replace(myDLLDirectory, "JSECURITY.DLL", "")
-        myDLLDirectory = Replace(myDLLDirectory, "FILE:///", "")
+        myDLLDirectory = Path.GetDirectoryName(New Uri(myDLLDirectory).LocalPath) & Path.DirectorySeparatorChar
         TraceLog(TraceLevel.Verbose, "Returning " & myDLLDirectory)
 
         Return myDLLDirectory

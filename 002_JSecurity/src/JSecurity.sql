@@ -1,0 +1,105 @@
+-- JSecurity.mdb: the schema that the JSecurity classes query, and the data that they start from.
+-- The build runs this with sqlite3 to make JSecurity.mdb beside JSecurity.dll, where none exists.
+
+CREATE TABLE SecurityValueNames (
+    ValueName      VARCHAR(50) PRIMARY KEY,
+    FullName       VARCHAR(100),
+    GridHeaderName VARCHAR(50),
+    Category       VARCHAR(50),
+    [Order]        INTEGER NOT NULL,
+    ValueType      VARCHAR(10),
+    DisplayFormat  VARCHAR(20),
+    QualityRule    VARCHAR(255),
+    QualityWeight  REAL
+);
+
+CREATE TABLE SecurityValues (
+    Symbol        VARCHAR(50) NOT NULL COLLATE NOCASE,
+    Source        VARCHAR(50) NOT NULL,
+    ValueName     VARCHAR(50) NOT NULL,
+    SecurityValue VARCHAR(50),
+    Quality       REAL,
+    QualityWeight REAL,
+    LastUpdate    DATETIME,
+    PRIMARY KEY (Symbol, Source, ValueName)
+);
+
+CREATE TABLE Calculations (
+    CalcOrder       INTEGER PRIMARY KEY,
+    ResultValueName VARCHAR(50),
+    Calculation     VARCHAR(255)
+);
+
+CREATE TABLE Providers (
+    ProviderName VARCHAR(50) PRIMARY KEY,
+    TypeName     VARCHAR(100),
+    Active       BIT,
+    NormalCount  INTEGER,
+    URI          VARCHAR(255),
+    XPath        VARCHAR(255)
+);
+
+CREATE TABLE ProviderValueNames (
+    ProviderName   VARCHAR(50) NOT NULL,
+    ValueName      VARCHAR(50) NOT NULL,
+    Rules          VARCHAR(100),
+    SearchName     VARCHAR(100),
+    SearchPosition INTEGER,
+    [Order]        INTEGER,
+    PRIMARY KEY (ProviderName, ValueName)
+);
+
+CREATE TABLE SummaryDisplayValueNames (
+    ValueName VARCHAR(50) PRIMARY KEY,
+    [Order]   INTEGER
+);
+
+-- The catalogue of value names, by the Details tab's categories.
+INSERT INTO SecurityValueNames (ValueName, FullName, GridHeaderName, Category, [Order], ValueType, DisplayFormat) VALUES
+    ('SecurityRank', 'Security Rank', 'Rank', 'Rank', 1, 'Number', 'N1'),
+    ('StockScouterRank', 'StockScouter Rank', 'Scouter', 'Rank', 2, 'Number', 'N0'),
+    ('Price', 'Last Price', 'Price', 'Price', 1, 'Number', 'N2'),
+    ('Change', 'Change Today', 'Change', 'Price', 2, 'Number', 'N2'),
+    ('High52Week', '52 Week High', '52W High', 'Price', 3, 'Number', 'N2'),
+    ('Low52Week', '52 Week Low', '52W Low', 'Price', 4, 'Number', 'N2'),
+    ('CompanyName', 'Company Name', 'Company', 'Company', 1, 'String', ''),
+    ('Sector', 'Sector', 'Sector', 'Company', 2, 'String', ''),
+    ('Industry', 'Industry', 'Industry', 'Company', 3, 'String', ''),
+    ('Employees', 'Full Time Employees', 'Employees', 'Company', 4, 'Number', 'N0'),
+    ('FiscalYearEnd', 'Fiscal Year End Month', 'FY End', 'Company', 5, 'Number', 'N0'),
+    ('SharesOutstanding', 'Shares Outstanding', 'Shares', 'Shares', 1, 'Number', 'N0'),
+    ('MarketCap', 'Market Capitalization', 'Market Cap', 'Shares', 2, 'Number', 'N0'),
+    ('UserSharesHeld', 'Shares Held', 'Held', 'Shares', 3, 'Number', 'N0'),
+    ('UserSharesHeldValue', 'Value of Shares Held', 'Held Value', 'Shares', 4, 'Number', 'N2'),
+    ('UserPortfolioPercent', 'Percent of Portfolio Held', 'Portfolio %', 'Shares', 5, 'Number', 'P1'),
+    ('Revenue', 'Total Revenue', 'Revenue', 'Income', 1, 'Number', 'N0'),
+    ('NetIncome', 'Net Income', 'Net Income', 'Income', 2, 'Number', 'N0'),
+    ('TotalAssets', 'Total Assets', 'Assets', 'Income', 3, 'Number', 'N0'),
+    ('TotalLiabilities', 'Total Liabilities', 'Liabilities', 'Income', 4, 'Number', 'N0'),
+    ('EPS', 'Earnings per Share', 'EPS', 'Earnings', 1, 'Number', 'N2'),
+    ('EPSEstimateCurrentYear', 'EPS Estimate, Current Year', 'EPS Est CY', 'Earnings', 2, 'Number', 'N2'),
+    ('EPSEstimateNextYear', 'EPS Estimate, Next Year', 'EPS Est NY', 'Earnings', 3, 'Number', 'N2'),
+    ('EPSGrowth5Year', 'EPS Growth, Next 5 Years', 'EPS Gr 5Y', 'Earnings', 4, 'Number', 'P1'),
+    ('EPSGrowthNAIC', 'EPS Growth, NAIC', 'EPS Gr NAIC', 'Earnings', 5, 'Number', 'P1'),
+    ('SalesGrowthNAIC', 'Sales Growth, NAIC', 'Sales Gr NAIC', 'Earnings', 6, 'Number', 'P1'),
+    ('PE', 'Price / Earnings', 'P/E', 'Earnings Ratio', 1, 'Number', 'N1'),
+    ('ForwardPE', 'Price / Next Year''s Estimate', 'Fwd P/E', 'Earnings Ratio', 2, 'Number', 'N1'),
+    ('PEG', 'P/E / 5 Year Growth', 'PEG', 'Earnings Ratio', 3, 'Number', 'N2'),
+    ('ProfitMargin', 'Profit Margin', 'Margin', 'Ratio', 1, 'Number', 'P1'),
+    ('ReturnOnEquity', 'Return on Equity', 'ROE', 'Ratio', 2, 'Number', 'P1'),
+    ('DebtToAssets', 'Liabilities / Assets', 'Debt/Assets', 'Ratio', 3, 'Number', 'N2'),
+    ('DividendYield', 'Dividend Yield', 'Yield', 'Ratio', 4, 'Number', 'P2'),
+    ('PriceToBook', 'Price / Book', 'P/B', 'Price Ratio', 1, 'Number', 'N2'),
+    ('PriceToSales', 'Market Cap / Revenue', 'P/S', 'Price Ratio', 2, 'Number', 'N2'),
+    ('PercentOf52WeekHigh', 'Price / 52 Week High', '% of High', 'Price Ratio', 3, 'Number', 'P0');
+
+-- The Summary tab's columns, in Order.
+INSERT INTO SummaryDisplayValueNames (ValueName, [Order]) VALUES
+    ('SecurityRank', 1),
+    ('CompanyName', 2),
+    ('Price', 3),
+    ('PE', 4),
+    ('PEG', 5),
+    ('DividendYield', 6),
+    ('UserSharesHeld', 7),
+    ('UserSharesHeldValue', 8);
