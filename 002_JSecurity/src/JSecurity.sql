@@ -80,8 +80,9 @@ INSERT INTO SecurityValueNames (ValueName, FullName, GridHeaderName, Category, [
     ('EPSEstimateCurrentYear', 'EPS Estimate, Current Year', 'EPS Est CY', 'Earnings', 2, 'Number', 'N2'),
     ('EPSEstimateNextYear', 'EPS Estimate, Next Year', 'EPS Est NY', 'Earnings', 3, 'Number', 'N2'),
     ('EPSGrowth5Year', 'EPS Growth, Next 5 Years', 'EPS Gr 5Y', 'Earnings', 4, 'Number', 'P1'),
-    ('EPSGrowthNAIC', 'EPS Growth, NAIC', 'EPS Gr NAIC', 'Earnings', 5, 'Number', 'P1'),
-    ('SalesGrowthNAIC', 'Sales Growth, NAIC', 'Sales Gr NAIC', 'Earnings', 6, 'Number', 'P1'),
+    ('EPSGrowthNextYear', 'EPS Growth, Next Year', 'EPS Gr NY', 'Earnings', 5, 'Number', 'P1'),
+    ('EPSGrowthNAIC', 'EPS Growth, NAIC', 'EPS Gr NAIC', 'Earnings', 6, 'Number', 'P1'),
+    ('SalesGrowthNAIC', 'Sales Growth, NAIC', 'Sales Gr NAIC', 'Earnings', 7, 'Number', 'P1'),
     ('PE', 'Price / Earnings', 'P/E', 'Earnings Ratio', 1, 'Number', 'N1'),
     ('ForwardPE', 'Price / Next Year''s Estimate', 'Fwd P/E', 'Earnings Ratio', 2, 'Number', 'N1'),
     ('PEG', 'P/E / 5 Year Growth', 'PEG', 'Earnings Ratio', 3, 'Number', 'N2'),
@@ -103,3 +104,51 @@ INSERT INTO SummaryDisplayValueNames (ValueName, [Order]) VALUES
     ('DividendYield', 6),
     ('UserSharesHeld', 7),
     ('UserSharesHeldValue', 8);
+
+-- The data providers. URI names the page that each reads, with {Symbol} for the stock: here the
+-- quote server stand-in on this machine (stubs/QuoteServer, port 8642 by its setting), and for NAIC
+-- the database file NAIC.mdb that the build puts beside JSecurity.mdb, found from the folder that
+-- the program starts in. XPath selects the nodes that a page's values are searched in; for MSN it
+-- is the text that comes right before the rank.
+INSERT INTO Providers (ProviderName, TypeName, Active, NormalCount, URI, XPath) VALUES
+    ('YahooCSV', 'JSecurity.ProviderYahooCSV', 1, 4, 'http://127.0.0.1:8642/csv/{Symbol}', ''),
+    ('YahooBalance', 'JSecurity.ProviderYahooBalance', 1, 4, 'http://127.0.0.1:8642/balance/{Symbol}', '//td'),
+    ('YahooEstimates', 'JSecurity.ProviderYahooEstimates', 1, 2, 'http://127.0.0.1:8642/estimates/{Symbol}', '//td'),
+    ('YahooKeyStats', 'JSecurity.ProviderYahooKeyStats', 1, 6, 'http://127.0.0.1:8642/keystats/{Symbol}', '//td'),
+    ('YahooProfile', 'JSecurity.ProviderYahooProfile', 1, 4, 'http://127.0.0.1:8642/profile/{Symbol}', '//td'),
+    ('ThomsonEarnings', 'JSecurity.ProviderThomsonEarnings', 1, 2, 'http://127.0.0.1:8642/earnings/{Symbol}', '//td'),
+    ('MSN', 'JSecurity.ProviderMSN', 1, 1, 'http://127.0.0.1:8642/msn/{Symbol}', 'data-rank="'),
+    ('NAIC', 'JSecurity.ProviderNAIC', 1, 1, 'NAIC.mdb', '');
+
+-- What each provider fills: the CSV provider reads the SearchPosition-th comma-separated field,
+-- the page providers the node SearchPosition places after the one containing SearchName, and NAIC
+-- the Company column SearchName. Rules turn the text into the stored value.
+INSERT INTO ProviderValueNames (ProviderName, ValueName, Rules, SearchName, SearchPosition, [Order]) VALUES
+    ('YahooCSV', 'Price', '', '', 0, 1),
+    ('YahooCSV', 'Change', '', '', 1, 2),
+    ('YahooCSV', 'CompanyName', '', '', 2, 3),
+    ('YahooCSV', 'EPS', '', '', 3, 4),
+    ('YahooCSV', 'MarketCap', 'YahooNumber', '', 4, 5),
+    ('YahooCSV', 'DividendYield', 'Blank=0,/100', '', 5, 6),
+    ('YahooBalance', 'Revenue', '*1000', 'Total Revenue', 1, 1),
+    ('YahooBalance', 'NetIncome', '*1000', 'Net Income', 1, 2),
+    ('YahooBalance', 'TotalAssets', '*1000', 'Total Assets', 1, 3),
+    ('YahooBalance', 'TotalLiabilities', '*1000', 'Total Liabilities', 1, 4),
+    ('YahooEstimates', 'EPSEstimateCurrentYear', '', 'Avg. Estimate', 1, 1),
+    ('YahooEstimates', 'EPSEstimateNextYear', '', 'Avg. Estimate', 2, 2),
+    ('YahooKeyStats', 'PE', 'YahooNumber', 'Trailing P/E', 1, 1),
+    ('YahooKeyStats', 'High52Week', 'YahooNumber', '52-Week High', 1, 2),
+    ('YahooKeyStats', 'Low52Week', 'YahooNumber', '52-Week Low', 1, 3),
+    ('YahooKeyStats', 'SharesOutstanding', 'YahooNumber', 'Shares Outstanding', 1, 4),
+    ('YahooKeyStats', 'ProfitMargin', 'YahooNumber', 'Profit Margin', 1, 5),
+    ('YahooKeyStats', 'ReturnOnEquity', 'YahooNumber', 'Return on Equity', 1, 6),
+    ('YahooKeyStats', 'PriceToBook', 'YahooNumber', 'Price/Book', 1, 7),
+    ('YahooProfile', 'Sector', '', 'Sector', 1, 1),
+    ('YahooProfile', 'Industry', '', 'Industry', 1, 2),
+    ('YahooProfile', 'Employees', '', 'Full Time Employees', 1, 3),
+    ('YahooProfile', 'FiscalYearEnd', 'Month', 'Fiscal Year Ends', 1, 4),
+    ('ThomsonEarnings', 'EPSGrowth5Year', '/100', 'Long Term Growth', 1, 1),
+    ('ThomsonEarnings', 'EPSGrowthNextYear', '/100', 'Next Year Growth', 1, 2),
+    ('MSN', 'StockScouterRank', '', '', 0, 1),
+    ('NAIC', 'EPSGrowthNAIC', '/100', 'EPSGrowth', 0, 1),
+    ('NAIC', 'SalesGrowthNAIC', '/100', 'SalesGrowth', 0, 2);

@@ -9,7 +9,7 @@ Public Class SecurityManagement
         Get
             ' Loaded from the database on first read and cached. Setting Nothing forces a reload
             ' on the next read.
-            If _ValueNames Is Nothing Then ValueNames = SecurityValueNames.GetSecurityValueNames
+            If _ValueNames Is Nothing Then _ValueNames = SecurityValueNames.GetSecurityValueNames
             Return _ValueNames
         End Get
         Set(ByVal Value As SecurityValueNames)

@@ -2,6 +2,10 @@ Imports JSecurity
 
 Public Class StartTests
 
+    Public Sub New()
+        RemoveAllStocks()
+    End Sub
+
     <Fact>
     Public Sub MainLoadsValueNamesAndFillsSummaryAndDetails()
         Dim Sec As Security = Security.GetSecurity("TSTA")
@@ -30,11 +34,11 @@ Public Class StartTests
         Dim Form As New JPortfolio.Main
         Dim Shown As Form = Nothing
         Form.Show()
-        WhenDialogShows(Sub(F)
-                            Shown = F
-                            F.Close()
-                        End Sub)
-        Form.mnuHelpAbout.PerformClick()
+        ClickWithDialogs(AddressOf Form.mnuHelpAbout.PerformClick,
+                         Sub(F)
+                             Shown = F
+                             F.Close()
+                         End Sub)
         Form.Close()
         Assert.IsType(Of JPortfolio.About)(Shown)
         Assert.Contains("JPortfolio", Shown.Controls(0).Text)

@@ -1,3 +1,5 @@
+Imports JSecurity
+
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>
 
 ''' <summary>
@@ -7,21 +9,33 @@
 Module Ui
 
     ''' <summary>
-    ''' Once a modal dialog shows, Handle gets it; Handle must close it.
+    ''' Runs Click; each modal dialog that it opens goes to Handle, which must close it.
     ''' </summary>
-    Function WhenDialogShows(ByVal Handle As Action(Of Form)) As Timer
+    Sub ClickWithDialogs(ByVal Click As Action, ByVal Handle As Action(Of Form))
         Dim T As New Timer With {.Interval = 50}
         AddHandler T.Tick, Sub()
                                For Each F As Form In Application.OpenForms
                                    If F.Modal Then
-                                       T.Stop()
                                        Handle(F)
                                        Return
                                    End If
                                Next
                            End Sub
         T.Start()
-        Return T
-    End Function
+        Try
+            Click()
+        Finally
+            T.Dispose()
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Each test starts from a database without stored stocks.
+    ''' </summary>
+    Sub RemoveAllStocks()
+        For Each Symbol As String In Security.GetAllSymbols
+            Security.DeleteSecurity(Symbol)
+        Next
+    End Sub
 
 End Module

@@ -1,0 +1,35 @@
+Imports JSecurity
+
+Public Class ProviderTests
+
+    Public Sub New()
+        StartServer()
+        RemoveAllStocks()
+    End Sub
+
+    <Fact>
+    Public Sub LoadSecurityStoresValuesFromAllProvidersAndRank()
+        Dim Form As New JPortfolio.LoadSecurity
+        Dim Shown As String = Nothing
+        Form.Show()
+        Form.txtManual.Text = "ibm"
+        ClickWithDialogs(AddressOf Form.btnManualLoad.PerformClick,
+                         Sub(F)
+                             Shown = F.Text
+                             F.Close()
+                         End Sub)
+
+        Assert.Null(Shown)
+        Assert.False(Form.Visible)
+        Dim Stored As List(Of String) = Sources("IBM")
+        For Each Provider As String In {"YahooCSV", "YahooBalance", "YahooEstimates", "YahooKeyStats", "YahooProfile", "ThomsonEarnings", "MSN", "NAIC"}
+            Assert.Contains(Provider, Stored)
+        Next
+        Dim Values As SecurityValues = Security.GetSecurity("IBM").Values
+        Assert.NotEqual("", Values.ValueAsString("SecurityRank", True))
+        Assert.Equal("12", Values.ValueAsString("FiscalYearEnd", True))
+        Assert.Equal(138500000000.0, Values.Value("MarketCap", True))
+        Assert.Equal(57350000000.0, Values.Value("Revenue", True))
+    End Sub
+
+End Class
