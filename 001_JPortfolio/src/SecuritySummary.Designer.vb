@@ -64,7 +64,7 @@ Partial Class SecuritySummary
         Me.grdSummary.Name = "grdSummary"
         Me.grdSummary.RowHeadersVisible = False
         Me.grdSummary.RowHeadersWidth = 40
-        Me.grdSummary.RowTemplate.Height = 16
+        Me.grdSummary.RowTemplate.Height = 19
         Me.grdSummary.SelectionMode = System.Windows.Forms.DataGridViewSelectionMode.CellSelect
         Me.grdSummary.ShowCellErrors = False
         Me.grdSummary.ShowEditingIcon = False

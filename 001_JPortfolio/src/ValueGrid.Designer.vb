@@ -57,7 +57,7 @@ Partial Class ValueGrid
         Me.DataGridView.MultiSelect = False
         Me.DataGridView.Name = "DataGridView"
         Me.DataGridView.RowHeadersVisible = False
-        Me.DataGridView.RowTemplate.Height = 16
+        Me.DataGridView.RowTemplate.Height = 19
         Me.DataGridView.SelectionMode = System.Windows.Forms.DataGridViewSelectionMode.CellSelect
         Me.DataGridView.Size = New System.Drawing.Size(256, 203)
         Me.DataGridView.TabIndex = 1
@@ -68,7 +68,7 @@ Partial Class ValueGrid
         Me.lblTitle.ForeColor = System.Drawing.SystemColors.ActiveCaptionText
         Me.lblTitle.Location = New System.Drawing.Point(0, 0)
         Me.lblTitle.Name = "lblTitle"
-        Me.lblTitle.Size = New System.Drawing.Size(256, 13)
+        Me.lblTitle.Size = New System.Drawing.Size(256, 14)
         Me.lblTitle.TabIndex = 2
         Me.lblTitle.Text = "Grid Title"
         Me.lblTitle.TextAlign = System.Drawing.ContentAlignment.TopCenter
