@@ -152,3 +152,27 @@ INSERT INTO ProviderValueNames (ProviderName, ValueName, Rules, SearchName, Sear
     ('MSN', 'StockScouterRank', '', '', 0, 1),
     ('NAIC', 'EPSGrowthNAIC', '/100', 'EPSGrowth', 0, 1),
     ('NAIC', 'SalesGrowthNAIC', '/100', 'SalesGrowth', 0, 2);
+
+-- The derived values, in CalcOrder: a formula may use the results of those before it.
+-- UserTotalSharesHeldValue is the total of UserSharesHeldValue over all stocks.
+INSERT INTO Calculations (CalcOrder, ResultValueName, Calculation) VALUES
+    (1, 'UserSharesHeldValue', 'UserSharesHeld * Price'),
+    (2, 'UserPortfolioPercent', 'UserSharesHeldValue / UserTotalSharesHeldValue'),
+    (3, 'ForwardPE', 'Price / EPSEstimateNextYear'),
+    (4, 'PEG', 'PE / (EPSGrowth5Year * 100)'),
+    (5, 'DebtToAssets', 'TotalLiabilities / TotalAssets'),
+    (6, 'PriceToSales', 'MarketCap / Revenue'),
+    (7, 'PercentOf52WeekHigh', 'Price / High52Week');
+
+-- Quality rules give 1 (good), 0 or -1 (poor); the weights total 100 %, so that SecurityRank,
+-- 50 times one more than the weighted sum, stays between 0 and 100. SecurityRank's own rule has
+-- no weight.
+UPDATE SecurityValueNames SET QualityRule = 'PE < 15 ? 1 : (PE < 25 ? 0 : -1)', QualityWeight = 0.15 WHERE ValueName = 'PE';
+UPDATE SecurityValueNames SET QualityRule = 'PEG < 1 ? 1 : (PEG < 2 ? 0 : -1)', QualityWeight = 0.15 WHERE ValueName = 'PEG';
+UPDATE SecurityValueNames SET QualityRule = 'EPSGrowth5Year > 0.1 ? 1 : (EPSGrowth5Year > 0.05 ? 0 : -1)', QualityWeight = 0.15 WHERE ValueName = 'EPSGrowth5Year';
+UPDATE SecurityValueNames SET QualityRule = 'ReturnOnEquity > 0.2 ? 1 : (ReturnOnEquity > 0.1 ? 0 : -1)', QualityWeight = 0.15 WHERE ValueName = 'ReturnOnEquity';
+UPDATE SecurityValueNames SET QualityRule = 'ProfitMargin > 0.15 ? 1 : (ProfitMargin > 0.05 ? 0 : -1)', QualityWeight = 0.1 WHERE ValueName = 'ProfitMargin';
+UPDATE SecurityValueNames SET QualityRule = 'DebtToAssets < 0.5 ? 1 : (DebtToAssets < 0.8 ? 0 : -1)', QualityWeight = 0.1 WHERE ValueName = 'DebtToAssets';
+UPDATE SecurityValueNames SET QualityRule = 'DividendYield > 0.03 ? 1 : (DividendYield > 0.01 ? 0 : -1)', QualityWeight = 0.1 WHERE ValueName = 'DividendYield';
+UPDATE SecurityValueNames SET QualityRule = 'StockScouterRank >= 7 ? 1 : (StockScouterRank >= 4 ? 0 : -1)', QualityWeight = 0.1 WHERE ValueName = 'StockScouterRank';
+UPDATE SecurityValueNames SET QualityRule = 'SecurityRank >= 60 ? 1 : (SecurityRank >= 40 ? 0 : -1)' WHERE ValueName = 'SecurityRank';

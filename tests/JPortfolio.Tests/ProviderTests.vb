@@ -32,4 +32,18 @@ Public Class ProviderTests
         Assert.Equal(57350000000.0, Values.Value("Revenue", True))
     End Sub
 
+    <Fact>
+    Public Sub MassLoadKeepsOnlyStocksRankedAboveTheThreshold()
+        Dim Form As New JPortfolio.MassLoad
+        Form.Show()
+        Form.txtSymbols.Text = "ibm, f"
+        Form.txtSecurityRankKeep.Value = 50
+        Form.btnLoad.PerformClick()
+
+        Assert.Equal({"IBM"}, Security.GetAllSymbols)
+        Assert.Equal("Loading IBM" & vbTab & "55" & vbTab & "Saving" & vbCrLf & "Loading F" & vbTab & "32.5" & vbCrLf, Form.txtStatus.Text)
+        Assert.Equal("Load Complete, Added 1 new securities", Form.StatusStrip.Items(0).Text)
+        Form.Close()
+    End Sub
+
 End Class

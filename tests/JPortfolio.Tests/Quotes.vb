@@ -23,6 +23,17 @@ Module Quotes
     End Sub
 
     ''' <summary>
+    ''' Loads a stock from the providers and stores it, as File > Load Security does.
+    ''' </summary>
+    Function LoadStock(ByVal Symbol As String) As Security
+        StartServer()
+        Dim Stock As Security = Security.GetSecurity(Symbol)
+        Stock.RefreshValues()
+        Stock.Save()
+        Return Stock
+    End Function
+
+    ''' <summary>
     ''' Every source (provider name, Calc, OverRide) that a stored stock has values from.
     ''' </summary>
     Function Sources(ByVal Symbol As String) As List(Of String)
