@@ -28,10 +28,10 @@ Public Class RefreshTests
         ClickWithDialogs(AddressOf Form.mnuRefreshData.PerformClick,
                          Sub(F)
                              Dim Refresh As JPortfolio.ProviderRefresh = CType(F, JPortfolio.ProviderRefresh)
-                             If Refresh.btnCancel.Enabled Then
-                                 If ClickCancel Then Refresh.btnCancel.PerformClick()
-                                 Return
-                             End If
+                             ' The refresh runs from the dialog's Load: it is done once Cancel
+                             ' is disabled again after the old data was cleared.
+                             If Refresh.btnCancel.Enabled AndAlso ClickCancel Then Refresh.btnCancel.PerformClick()
+                             If Refresh.btnCancel.Enabled OrElse Refresh.txtErrors.Text = "" Then Return
                              Log = Refresh.txtErrors.Text
                              F.Close()
                          End Sub)

@@ -160,7 +160,7 @@ Public Class ScreenTests
         Dim IBM As Security = Security.GetSecurity("IBM")
         IBM.Values.SecurityValues.Select("ValueName='Price'")(0)("LastUpdate") = Now.AddDays(-40)
         IBM.Save()
-        Dim Original As String = Configuration.ConfigurationManager.AppSettings("ClearRetrievedDays")
+        Dim Original As String = StoredSettings.AppSettings.Settings("ClearRetrievedDays").Value
         Dim Captions As New List(Of String)
         Dim Answer As Action(Of Form) = Sub(F)
                                             Captions.Add(F.Text)

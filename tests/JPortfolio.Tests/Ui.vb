@@ -1,6 +1,20 @@
 Imports JSecurity
 
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+<Assembly: TestCollectionOrderer("JPortfolio.Tests.ComTestsLast", "JPortfolio.Tests")>
+
+''' <summary>
+''' Runs the spreadsheet tests last: System.Web's cache, which JSecurity.COM uses, turns this
+''' process's ConfigurationManager.AppSettings to web settings, and the refresh and Preferences
+''' tests read the program's settings through it.
+''' </summary>
+Public Class ComTestsLast
+    Implements ITestCollectionOrderer
+
+    Public Function OrderTestCollections(ByVal TestCollections As IEnumerable(Of Abstractions.ITestCollection)) As IEnumerable(Of Abstractions.ITestCollection) Implements ITestCollectionOrderer.OrderTestCollections
+        Return TestCollections.OrderBy(Function(C) C.DisplayName.Contains("ComTests"))
+    End Function
+End Class
 
 ''' <summary>
 ''' The forms run on the test's own thread under Xvfb; a modal dialog is reached through a timer
