@@ -13,6 +13,7 @@ CREATE TABLE SecurityValueNames (
     QualityWeight  REAL
 );
 
+-- Symbols compare without regard to case, as Jet's text does.
 CREATE TABLE SecurityValues (
     Symbol        VARCHAR(50) NOT NULL COLLATE NOCASE,
     Source        VARCHAR(50) NOT NULL,

@@ -13,7 +13,6 @@ Public Enum OleDbType
 End Enum
 
 Public Class OleDbParameter
-    Public Property ParameterName As String
     Public Property Value As Object
 End Class
 
@@ -21,7 +20,7 @@ Public Class OleDbParameterCollection
     Inherits List(Of OleDbParameter)
 
     Public Function AddWithValue(ByVal ParameterName As String, ByVal Value As Object) As OleDbParameter
-        Dim Parameter As New OleDbParameter With {.ParameterName = ParameterName, .Value = Value}
+        Dim Parameter As New OleDbParameter With {.Value = Value}
         Add(Parameter)
         Return Parameter
     End Function
