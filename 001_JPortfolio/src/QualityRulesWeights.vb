@@ -14,6 +14,8 @@ Public Class QualityRulesWeights
             ' designer columns, bound by DataPropertyName, should show.
             Me.grdValueNames.AutoGenerateColumns = False
             Me.grdValueNames.DataSource = JSecurity.SecurityManagement.ValueNames
+            ' The designer leaves out the default width, which Mono shows as 5 pixels.
+            Me.Column6.Width = 100
         Catch ex As Exception
             Tracing.TraceLog(TraceLevel.Error, "Error loading fundamental weights, " & ex.Message)
             MessageBox.Show("Error loading fundamental weights, " & ex.Message, "Error", MessageBoxButtons.OK)

@@ -128,7 +128,7 @@ Public Class ValueGrid
         Dim newSecurityValue As String = e.Row.Item("SecurityValue").ToString
         Tracing.TraceLog(TraceLevel.Info, "ValueName " + valueName + ", NewSecurityValue " + newSecurityValue)
 
-        RaiseEvent GridChanged(valueName, newSecurityValue)
+        BeginInvoke(Sub() RaiseEvent GridChanged(valueName, newSecurityValue))
 
     End Sub
 End Class

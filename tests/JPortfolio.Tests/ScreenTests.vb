@@ -27,11 +27,9 @@ Public Class ScreenTests
         Return Form.ucSecurityDetail
     End Function
 
-    ''' <summary>
-    ''' Types a value into a Details grid's row, as the grid commits an edit.
-    ''' </summary>
     Private Sub EditValue(ByVal ValueGrid As JPortfolio.ValueGrid, ByVal ValueName As String, ByVal Value As String)
-        Grid(ValueGrid).Select("ValueName='" & ValueName & "'")(0)("SecurityValue") = Value
+        Dim Row As DataGridViewRow = ValueGrid.DataGridView.Rows.Cast(Of DataGridViewRow).First(Function(R) R.Cells("ValueName").Value.Equals(ValueName))
+        TypeIntoCell(Row.Cells("SecurityValue"), Value)
     End Sub
 
     <Fact>
@@ -86,6 +84,7 @@ Public Class ScreenTests
         Assert.Equal(1.0F, IBM.Quality("PE"))
         Assert.Equal(1502.5, IBM.Value("UserSharesHeldValue", True).Value, 6)
         Assert.Equal("X", Grid(Detail.ucGridEarningsRatio).Rows(0)("OverRide"))
+        Assert.Equal(Color.LightGreen, Detail.ucGridEarningsRatio.DataGridView.Rows(0).DefaultCellStyle.BackColor)
         Assert.Equal(1085.0 / 2587.5, Security.GetSecurity("F").Values.Value("UserPortfolioPercent", True).Value, 6)
     End Sub
 
@@ -136,17 +135,21 @@ Public Class ScreenTests
                                  Dim Rules As JPortfolio.QualityRulesWeights = CType(F, JPortfolio.QualityRulesWeights)
                                  Dim Row As Integer = CType(SecurityManagement.ValueNames, IList).IndexOf(SecurityManagement.ValueNames("DividendYield"))
                                  Assert.Equal("100.00 %", Rules.txtTotalPercent.Text)
-                                 Rules.grdValueNames.Rows(Row).Cells(Rules.Column7.Index).Value = 0.2F
+                                 Assert.Equal(100, Rules.Column6.Width)
+                                 TypeIntoCell(Rules.grdValueNames.Rows(Row).Cells(Rules.Column6.Index), "DividendYield > 0.05 ? 1 : -1")
+                                 TypeIntoCell(Rules.grdValueNames.Rows(Row).Cells(Rules.Column7.Index), "0.2")
                                  Total = Rules.txtTotalPercent.Text
                                  Rules.btnSave.PerformClick()
                              End Sub)
             Assert.Equal("110.00 %", Total)
-            Assert.Equal("60", Security.GetSecurity("IBM").Values.ValueAsString("SecurityRank", True))
-            Assert.Equal("60", Form.ucSecuritySummary.grdSummary.Rows(1).Cells(1).FormattedValue.ToString.Substring(0, 2))
+            Assert.Equal(-1.0F, Security.GetSecurity("IBM").Values.Quality("DividendYield"))
+            Assert.Equal("40", Security.GetSecurity("IBM").Values.ValueAsString("SecurityRank", True))
+            Assert.Equal("40", Form.ucSecuritySummary.grdSummary.Rows(1).Cells(1).FormattedValue.ToString.Substring(0, 2))
             SecurityManagement.ValueNames = Nothing
             Assert.Equal(0.2F, SecurityManagement.ValueNames("DividendYield").QualityWeight)
         Finally
             SecurityManagement.ValueNames("DividendYield").QualityWeight = 0.1F
+            SecurityManagement.ValueNames("DividendYield").QualityRule = "DividendYield > 0.03 ? 1 : (DividendYield > 0.01 ? 0 : -1)"
             SecurityManagement.ValueNames.Save()
         End Try
     End Sub

@@ -44,6 +44,20 @@ Module Ui
     End Sub
 
     ''' <summary>
+    ''' Types Text into a grid's cell and presses Enter, as a user does.
+    ''' </summary>
+    Sub TypeIntoCell(ByVal Cell As DataGridViewCell, ByVal Text As String)
+        Dim View As DataGridView = Cell.DataGridView
+        View.Focus()
+        View.CurrentCell = Cell
+        Assert.True(View.BeginEdit(True))
+        View.EditingControl.Text = Text
+        Dim Enter As Message = Message.Create(View.EditingControl.Handle, &H100, New IntPtr(Keys.Enter), IntPtr.Zero)
+        View.EditingControl.PreProcessMessage(Enter)
+        Application.DoEvents()
+    End Sub
+
+    ''' <summary>
     ''' Each test starts from a database without stored stocks.
     ''' </summary>
     Sub RemoveAllStocks()
