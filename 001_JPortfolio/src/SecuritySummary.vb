@@ -26,6 +26,7 @@ Public Class SecuritySummary
             Call AddColumns(SummaryData)
             Call FillSummaryData(SummaryData)
             grdSummary.DataSource = SummaryData
+            grdSummary.AutoResizeColumns()
             Call ColorCells()
         Catch ex As Exception
             Tracing.TraceLog(TraceLevel.Error, "Error loading Portfolio Summary, " & ex.Message)

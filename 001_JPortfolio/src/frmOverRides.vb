@@ -62,6 +62,7 @@ Public Class frmOverRides
             AddHandler dt.RowDeleted, AddressOf Data_Removed
 
             Me.grdOverRides.DataSource = dt
+            Me.grdOverRides.AutoResizeColumns()
 
         Catch ex As Exception
             Tracing.TraceLog(TraceLevel.Error, "Error loading OverRide grid, " & ex.Message)

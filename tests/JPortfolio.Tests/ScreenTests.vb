@@ -44,6 +44,7 @@ Public Class ScreenTests
         Assert.Equal(Color.LightCoral, Summary.Rows(0).Cells(1).Style.BackColor)
         Assert.Equal(Color.Gold, Summary.Rows(1).Cells(1).Style.BackColor)
         Assert.Equal(Color.White, Summary.Rows(1).Cells(2).Style.BackColor)
+        Assert.True(ColumnsFitTheirValues(Summary))
 
         Summary.Sort(Summary.Columns(1), System.ComponentModel.ListSortDirection.Descending)
         Assert.Equal("IBM", Summary.Rows(0).Cells(0).Value)
@@ -114,6 +115,7 @@ Public Class ScreenTests
                              Assert.Equal("PE", Table.Rows(0)("ValueName"))
                              Assert.Equal("12.0", Table.Rows(0)("OverRideValue"))
                              Assert.Equal("17.7", Table.Rows(0)("ProviderValue"))
+                             Assert.True(ColumnsFitTheirValues(OverRideForm.grdOverRides))
                              Table.Rows(0).Delete()
                              OverRideForm.btnRenew.PerformClick()
                              F.Close()

@@ -58,6 +58,14 @@ Module Ui
     End Sub
 
     ''' <summary>
+    ''' Whether every column is as wide as the text of each of its cells.
+    ''' </summary>
+    Function ColumnsFitTheirValues(ByVal View As DataGridView) As Boolean
+        Return View.Rows.Cast(Of DataGridViewRow).All(Function(R) R.Cells.Cast(Of DataGridViewCell).All(
+            Function(C) C.OwningColumn.Width >= TextRenderer.MeasureText(CStr(C.FormattedValue), View.Font).Width))
+    End Function
+
+    ''' <summary>
     ''' Each test starts from a database without stored stocks.
     ''' </summary>
     Sub RemoveAllStocks()
