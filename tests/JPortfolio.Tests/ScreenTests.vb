@@ -131,6 +131,7 @@ Public Class ScreenTests
     <Fact>
     Public Sub QualityRulesAndWeightsShowTheTotalAndSaveRecalculates()
         Dim Total As String = Nothing
+        Dim Rule As String = SecurityManagement.ValueNames("DividendYield").QualityRule
         Try
             ClickWithDialogs(AddressOf Form.mnuQualityRules.PerformClick,
                              Sub(F)
@@ -151,7 +152,7 @@ Public Class ScreenTests
             Assert.Equal(0.2F, SecurityManagement.ValueNames("DividendYield").QualityWeight)
         Finally
             SecurityManagement.ValueNames("DividendYield").QualityWeight = 0.1F
-            SecurityManagement.ValueNames("DividendYield").QualityRule = "DividendYield > 0.03 ? 1 : (DividendYield > 0.01 ? 0 : -1)"
+            SecurityManagement.ValueNames("DividendYield").QualityRule = Rule
             SecurityManagement.ValueNames.Save()
         End Try
     End Sub
