@@ -42,7 +42,8 @@ Public Class MassLoad
             sec = JSecurity.Security.GetSecurity(state)
             sec.RefreshValues()
             Rank = sec.Values.Value("SecurityRank", True)
-            Value = Rank.Value
+            ' A stock without a rank counts as 0, so it is not kept.
+            Value = Rank.GetValueOrDefault
             txtStatus.AppendText(Value.ToString)
             ' The test is strictly greater than, so with the default threshold of 70 a rank of
             ' exactly 70 is not saved.

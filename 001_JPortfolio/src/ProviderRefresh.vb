@@ -70,10 +70,11 @@ Public Class ProviderRefresh
     Handles Timer.Tick
         Tracing.TraceLog(TraceLevel.Info)
         ' Stop the timer while loading, because DoEvents in the loop could otherwise let another
-        ' tick start a nested load. Restarting afterwards begins a fresh 30-minute wait.
+        ' tick start a nested load. Restarting afterwards begins a fresh 30-minute wait, unless
+        ' the form was closed during the load.
         Timer.Stop()
         LoadData()
-        Timer.Start()
+        If Me.Visible Then Timer.Start()
     End Sub
 
     Private Sub LoadData()

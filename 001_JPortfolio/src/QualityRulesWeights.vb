@@ -60,6 +60,7 @@ Public Class QualityRulesWeights
         ' The recalculation and the SecurityChanged event run even when the save above fails.
         AddHandler JSecurity.SecurityManagement.ReCalcStatus, AddressOf ReCalcStatus
         JSecurity.SecurityManagement.ReCalculateAll()
+        RemoveHandler JSecurity.SecurityManagement.ReCalcStatus, AddressOf ReCalcStatus
 
         'raise changed event
         RaiseEvent SecurityChanged()

@@ -192,6 +192,10 @@ Public Class SecurityDetail
         If r = MsgBoxResult.No Then Exit Sub
 
         JSecurity.Security.DeleteSecurity(lstSymbols.SelectedValue.ToString)
+        ' The grids show nothing until the reloaded list selects a symbol; it selects none once
+        ' the last security is gone.
+        _CurrentDetailSecurity = Nothing
+        RefreshGrids()
 
         'Refresh UC list with deleted removed
         RefreshUC()

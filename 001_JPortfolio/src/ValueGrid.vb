@@ -62,7 +62,10 @@ Public Class ValueGrid
         ' Setting Category does not refresh, so set it before Security or before the control
         ' loads.
         If Category.Length = 0 Then Return
-        If _Security Is Nothing Then Return
+        If _Security Is Nothing Then
+            DataGridView.DataSource = Nothing
+            Return
+        End If
 
         'Populate ValueNames
         Dim dataTable As New DataTable()

@@ -43,6 +43,18 @@ Public Class ProviderTests
         Assert.Equal({"IBM"}, Security.GetAllSymbols)
         Assert.Equal("Loading IBM" & vbTab & "55" & vbTab & "Saving" & vbCrLf & "Loading F" & vbTab & "32.5" & vbCrLf, Form.txtStatus.Text)
         Assert.Equal("Load Complete, Added 1 new securities", Form.StatusStrip.Items(0).Text)
+
+        ' With SecurityRank typed as text in the rules grid, a stock has no rank: it is not kept.
+        SecurityManagement.ValueNames("SecurityRank").ValueType = "String"
+        Try
+            Form.txtSymbols.Text = "ko"
+            Form.btnLoad.PerformClick()
+        Finally
+            SecurityManagement.ValueNames("SecurityRank").ValueType = "Number"
+        End Try
+        Assert.EndsWith("Loading KO" & vbTab & "0" & vbCrLf, Form.txtStatus.Text)
+        Assert.Equal({"IBM"}, Security.GetAllSymbols)
+        Assert.Equal(Cursors.Default, Form.Cursor)
         Form.Close()
     End Sub
 

@@ -64,6 +64,35 @@ Public Class RefreshTests
     End Sub
 
     <Fact>
+    Public Sub ClosingDuringATimedRefreshEndsTheRepeats()
+        Dim Form As New JPortfolio.Main
+        Dim Refresh As JPortfolio.ProviderRefresh = Nothing
+        Dim Timed As Boolean
+        StoreStalePrice("IBM")
+        Form.Show()
+        ClickWithDialogs(AddressOf Form.mnuRefreshData.PerformClick,
+                         Sub(F)
+                             Refresh = CType(F, JPortfolio.ProviderRefresh)
+                             ' Closed while the timer's refresh runs, after the first has ended.
+                             If Refresh.btnCancel.Enabled <> Timed OrElse Refresh.txtErrors.Text = "" Then Return
+                             If Timed Then
+                                 F.Close()
+                             Else
+                                 ' The 30 minutes between refreshes pass in a moment.
+                                 CType(GetType(JPortfolio.ProviderRefresh).GetField("_Timer", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(Refresh), Timer).Interval = 100
+                                 Timed = True
+                             End If
+                         End Sub)
+        Form.Close()
+        StoreStalePrice("IBM")
+        For i As Integer = 1 To 20
+            Application.DoEvents()
+            Threading.Thread.Sleep(50)
+        Next
+        Assert.Equal("1", Price("IBM"))
+    End Sub
+
+    <Fact>
     Public Sub RefreshCommandLineRunsTheRefresh()
         StoreStalePrice("IBM")
         Dim Program As Process = Process.Start(New ProcessStartInfo("mono", "JPortfolio.exe /Refresh") With {
