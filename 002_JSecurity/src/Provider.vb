@@ -81,21 +81,25 @@ Public MustInherit Class Provider
             & " FROM Providers" _
             & " WHERE ProviderName = @Provider "
 
-        Cmd = New OleDbCommand(SQL, DB)
-        Cmd.Parameters.AddWithValue("@Provider", ProviderName)
-        Dr = Cmd.ExecuteReader()
+        Try
+            Cmd = New OleDbCommand(SQL, DB)
+            Cmd.Parameters.AddWithValue("@Provider", ProviderName)
+            Dr = Cmd.ExecuteReader()
 
-        If Not Dr.Read Then
-            TraceLog(TraceLevel.Warning, "Error getting information for " & ProviderName)
-            Throw New ArgumentOutOfRangeException("ProviderName", ProviderName, "Unknown ProviderName")
-        End If
+            If Not Dr.Read Then
+                TraceLog(TraceLevel.Warning, "Error getting information for " & ProviderName)
+                Throw New ArgumentOutOfRangeException("ProviderName", ProviderName, "Unknown ProviderName")
+            End If
 
-        ' When at least CountNormal values are found, GetMissingDataErrors reports nothing.
-        CountNormal = CInt(Dr("NormalCount"))
-        URI = Dr("URI").ToString
-        XPath = Dr("XPath").ToString
+            ' When at least CountNormal values are found, GetMissingDataErrors reports nothing.
+            CountNormal = CInt(Dr("NormalCount"))
+            URI = Dr("URI").ToString
+            XPath = Dr("XPath").ToString
 
-        Dr.Close()
+            Dr.Close()
+        Finally
+            DB.Close()
+        End Try
     End Sub
 
     Private Sub GetProviderValueList()

@@ -31,7 +31,7 @@ Public Class ProviderMSN
             Exit Sub
         End If
 
-        Dim s As String = InputString.Substring(Position + Search.Length, 5)
+        Dim s As String = InputString.Substring(Position + Search.Length, Math.Min(5, InputString.Length - Position - Search.Length))
 
         Dim x As Integer = s.IndexOf("""")
         If x <> -1 Then s = s.Substring(0, x)

@@ -33,36 +33,38 @@ Public Class Providers
             & " FROM Providers WHERE Active = True "
 
         Dim Cmd As New OleDbCommand(SQL, DB)
-        Dr = Cmd.ExecuteReader
+        Try
+            Dr = Cmd.ExecuteReader
 
-        While Dr.Read
+            While Dr.Read
 
-            Dim ProviderName As String = Dr("ProviderName").ToString
+                Dim ProviderName As String = Dr("ProviderName").ToString
 
-            Dim ProviderTypeString As String = Dr("TypeName").ToString
-            ' TypeName must be resolvable by Type.GetType, and the type needs a public
-            ' parameterless constructor.
-            Dim ProviderType As Type = Type.GetType(ProviderTypeString)
-            If ProviderType Is Nothing Then
-                TraceLog(TraceLevel.Error, "Could not find provider type " & ProviderTypeString)
-                Throw New Exception("Could not find provider type " & ProviderTypeString)
-            End If
+                Dim ProviderTypeString As String = Dr("TypeName").ToString
+                ' TypeName must be resolvable by Type.GetType, and the type needs a public
+                ' parameterless constructor.
+                Dim ProviderType As Type = Type.GetType(ProviderTypeString)
+                If ProviderType Is Nothing Then
+                    TraceLog(TraceLevel.Error, "Could not find provider type " & ProviderTypeString)
+                    Throw New Exception("Could not find provider type " & ProviderTypeString)
+                End If
 
-            Dim ProviderObject As Provider = CType(Activator.CreateInstance(ProviderType), Provider)
-            If ProviderObject Is Nothing Then
-                TraceLog(TraceLevel.Error, "Error creating provider class " & ProviderTypeString)
-                Throw New Exception("Error creating provider class " & ProviderTypeString)
-            End If
+                Dim ProviderObject As Provider = CType(Activator.CreateInstance(ProviderType), Provider)
+                If ProviderObject Is Nothing Then
+                    TraceLog(TraceLevel.Error, "Error creating provider class " & ProviderTypeString)
+                    Throw New Exception("Error creating provider class " & ProviderTypeString)
+                End If
 
-            ' The name must be set before Load, because LoadProviderInfo queries by it. Any load
-            ' failure throws out of GetProviders.
-            ProviderObject.ProviderName = ProviderName
-            ProviderObject.Load()
+                ' The name must be set before Load, because LoadProviderInfo queries by it. Any load
+                ' failure throws out of GetProviders.
+                ProviderObject.ProviderName = ProviderName
+                ProviderObject.Load()
 
-            P.Add(ProviderObject)
-        End While
-
-        DB.Close()
+                P.Add(ProviderObject)
+            End While
+        Finally
+            DB.Close()
+        End Try
 
         Return P
     End Function

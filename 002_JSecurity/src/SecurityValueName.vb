@@ -177,7 +177,7 @@ Public Class SecurityValueNames
         Dim List As New SecurityValueNames
 
         Try
-            Dim Sql As String = "SELECT ValueName, FullName, GridHeaderName, Category, Order, " & _
+            Dim Sql As String = "SELECT ValueName, FullName, GridHeaderName, Category, [Order], " & _
                 "       ValueType, DisplayFormat, QualityRule, QualityWeight FROM SecurityValueNames "
             Dim Cmd As New OleDbCommand(Sql, DB)
 
@@ -211,9 +211,9 @@ Public Class SecurityValueNames
         Catch ex As Exception
             Tracing.TraceLog(TraceLevel.Error, "Error loading Security Value Names, " & ex.Message)
             Throw
+        Finally
+            DB.Close()
         End Try
-
-        DB.Close()
 
         Return List
     End Function

@@ -290,9 +290,12 @@ Public Class SecurityValues
                                 "FROM SecurityValues " & _
                                "WHERE Source = 'OverRide' " & _
                                "ORDER BY Symbol, ValueName "
-        myDataAdapter = New OleDbDataAdapter(mySQL, cn)
-        myDataAdapter.Fill(myDataTable)
-        cn.Close()
+        Try
+            myDataAdapter = New OleDbDataAdapter(mySQL, cn)
+            myDataAdapter.Fill(myDataTable)
+        Finally
+            cn.Close()
+        End Try
 
         Return myDataTable
     End Function
@@ -342,9 +345,10 @@ Public Class SecurityValues
         ' (Last update older than clear days and not an override value) 
         ' OR
         ' (last update older than the over ride clear days)
-        Dim myClearSql As String = "(LastUpdate < #" & myRetrievedExpirationDate & "#    AND Source <> '" & _
+        ' The dates are written in the invariant culture, which is how the filter reads them.
+        Dim myClearSql As String = "(LastUpdate < #" & myRetrievedExpirationDate.ToString(Globalization.CultureInfo.InvariantCulture) & "#    AND Source <> '" & _
                                  SourceOverRide & "')      OR                                          " & _
-                                    "(LastUpdate < #" & myOverRideExpirationDate & "#     AND Source = '" & _
+                                    "(LastUpdate < #" & myOverRideExpirationDate.ToString(Globalization.CultureInfo.InvariantCulture) & "#     AND Source = '" & _
                                  SourceOverRide & "')      "
         Dim myRemoveRows As DataRow() = _SecurityValues.Select(myClearSql)
 
@@ -411,10 +415,10 @@ Public Class SecurityValues
             TraceLog(TraceLevel.Error, "Error saving to database, " & ex.Message)
             ' Rethrows after logging so the caller knows nothing was saved.
             Throw
+        Finally
+            ' Close connection.
+            cn.Close()
         End Try
-
-        ' Close connection.
-        cn.Close()
     End Sub
 
     ''' <summary>

@@ -40,9 +40,10 @@ Public Class SummaryDisplayValueNames
             TraceLog(TraceLevel.Error, "Error loading data, " & ex.Message)
             ' Unlike GetSecurityValues, a load failure reaches the caller.
             Throw
+        Finally
+            ' Close connection.
+            cn.Close()
         End Try
-        ' Close connection.
-        cn.Close()
 
         Return mySummaryDisplayValueNames
     End Function

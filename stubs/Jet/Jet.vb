@@ -1,8 +1,9 @@
 ' Stand-in for System.Data.OleDb with the Jet provider, which Mono does not implement: the same
 ' class names, in the global namespace so that they take the place of System.Data's under the
 ' files' Imports System.Data.OleDb, doing Jet's part on SQLite through Mono.Data.Sqlite. It keeps
-' what the code relies on: parameters bound by position, the column Order written bare, and a
-' missing database file failing to open instead of being created.
+' what the code relies on: parameters bound by position, the column Order written after its
+' table's name (a bare Order fails, as in Jet), and a missing database file failing to open
+' instead of being created.
 Imports System.Data.Common
 Imports System.IO
 Imports System.Text.RegularExpressions
@@ -33,6 +34,7 @@ End Class
 Public Class OleDbConnection
     Private _DataSource As String
     Private _Readers As New List(Of SqliteDataReader)
+    Private _Commands As New List(Of SqliteCommand)
     Friend Sqlite As SqliteConnection
 
     Public Sub New(ByVal ConnectionString As String)
@@ -51,12 +53,22 @@ Public Class OleDbConnection
         Return Reader
     End Function
 
-    ' Closing the connection ends the readers that the code left open on it, as Jet does.
+    Friend Function Track(ByVal Command As SqliteCommand) As SqliteCommand
+        _Commands.Add(Command)
+        Return Command
+    End Function
+
+    ' Closing the connection ends the readers that the code left open on it, as Jet does, and
+    ' releases the file: SQLite keeps it open while a command made on it is undisposed.
     Public Sub Close()
         For Each Reader As SqliteDataReader In _Readers
             Reader.Close()
         Next
         _Readers.Clear()
+        For Each Command As SqliteCommand In _Commands
+            Command.Dispose()
+        Next
+        _Commands.Clear()
         If Sqlite IsNot Nothing Then Sqlite.Close()
     End Sub
 End Class
@@ -75,15 +87,15 @@ Public Class OleDbCommand
     End Sub
 
     ' Jet's SQL in SQLite's words: the n-th @name takes the n-th parameter, whatever its name, and
-    ' the column Order is quoted.
+    ' the column Order after a table's name is quoted.
     Friend Function ToSqlite() As SqliteCommand
         Dim Position As Integer = -1
         Dim Sql As String = Regex.Replace(CommandText, "@\w+", Function(m)
                                                                    Position += 1
                                                                    Return "@p" & Position
                                                                End Function)
-        Sql = Regex.Replace(Sql, "(?<![\[\w@])Order\b", "[Order]")
-        Dim Command As New SqliteCommand(Sql, Connection.Sqlite)
+        Sql = Regex.Replace(Sql, "(?<=\.)Order\b", "[Order]")
+        Dim Command As SqliteCommand = Connection.Track(New SqliteCommand(Sql, Connection.Sqlite))
         For i As Integer = 0 To Parameters.Count - 1
             Command.Parameters.AddWithValue("@p" & i, Parameters(i).Value)
         Next

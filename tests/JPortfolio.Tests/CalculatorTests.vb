@@ -59,7 +59,14 @@ Public Class CalculatorTests
             Row("LastUpdate") = Now.AddDays(-Ages(Row("ValueName").ToString))
         Next
 
-        Assert.Equal(2, Values.ClearOldData(30, 180))
+        ' Under a culture that writes dates day first, with dots
+        Dim Culture As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE")
+        Try
+            Assert.Equal(2, Values.ClearOldData(30, 180))
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = Culture
+        End Try
         Assert.Equal("", Values.ValueAsString("Price", True))
         Assert.Equal("1", Values.ValueAsString("EPS", True))
         Assert.Equal("1", Values.ValueAsString("PE", True))

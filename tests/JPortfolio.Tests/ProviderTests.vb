@@ -7,10 +7,22 @@ Public Class ProviderTests
         RemoveAllStocks()
     End Sub
 
+    ''' <summary>
+    ''' How many files this process holds open on the program's database.
+    ''' </summary>
+    Private Shared Function OpenDatabaseFiles() As Integer
+        Return IO.Directory.GetFiles("/proc/self/fd").Count(Function(F) If(Mono.Unix.UnixPath.TryReadLink(F), "").EndsWith("JSecurity.mdb"))
+    End Function
+
     <Fact>
     Public Sub LoadSecurityStoresValuesFromAllProvidersAndRank()
         Dim Form As New JPortfolio.LoadSecurity
         Dim Shown As String = Nothing
+        ' Creating the providers from their rows leaves the database closed.
+        Dim OpenBefore As Integer = OpenDatabaseFiles()
+        Assert.Equal(8, Providers.GetProviders.Count)
+        Assert.Equal(OpenBefore, OpenDatabaseFiles())
+
         Form.Show()
         Form.txtManual.Text = "ibm"
         ClickWithDialogs(AddressOf Form.btnManualLoad.PerformClick,
