@@ -66,13 +66,12 @@ Public Class RefreshTests
     <Fact>
     Public Sub ClosingDuringATimedRefreshEndsTheRepeats()
         Dim Form As New JPortfolio.Main
-        Dim Refresh As JPortfolio.ProviderRefresh = Nothing
         Dim Timed As Boolean
         StoreStalePrice("IBM")
         Form.Show()
         ClickWithDialogs(AddressOf Form.mnuRefreshData.PerformClick,
                          Sub(F)
-                             Refresh = CType(F, JPortfolio.ProviderRefresh)
+                             Dim Refresh As JPortfolio.ProviderRefresh = CType(F, JPortfolio.ProviderRefresh)
                              ' Closed while the timer's refresh runs, after the first has ended.
                              If Refresh.btnCancel.Enabled <> Timed OrElse Refresh.txtErrors.Text = "" Then Return
                              If Timed Then
