@@ -188,7 +188,7 @@ Public Class Main
     Private Sub TabControl_Selected(ByVal sender As System.Object, ByVal e As System.Windows.Forms.TabControlEventArgs) Handles TabControl.Selected
         ' Index 1 is the Details tab in the designer, so reordering the tabs changes which tab
         ' enables quality rank viewing.
-        If e.TabPage Is CType(TabControl.TabPages(1), TabPage) Then
+        If e.TabPage Is TabControl.TabPages(1) Then
             mnuViewQualityRank.Enabled = True
         Else
             mnuViewQualityRank.Enabled = False

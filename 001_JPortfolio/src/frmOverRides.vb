@@ -54,7 +54,7 @@ Public Class frmOverRides
                 displayFormat = SecurityManagement.ValueNames.Item(dr.Item("ValueName").ToString()).DisplayFormat
                 Dim updateSecurity As Security
                 updateSecurity = Security.GetSecurity(dr.Item("Symbol").ToString())
-                dr.Item("ProviderValue") = JSecurity.SecurityValues.FormatSecurityValue(valueType, displayFormat, updateSecurity.Values.ValueAsString(dr.Item("ValueName").ToString(), False).ToString())
+                dr.Item("ProviderValue") = JSecurity.SecurityValues.FormatSecurityValue(valueType, displayFormat, updateSecurity.Values.ValueAsString(dr.Item("ValueName").ToString(), False))
                 ' Formatting in place leaves display text in the table, not raw values.
                 dr.Item("OverRideValue") = JSecurity.SecurityValues.FormatSecurityValue(valueType, displayFormat, dr.Item("OverRideValue").ToString())
             Next

@@ -140,7 +140,7 @@ Public Class Calculator
             ' adds only weights that have a value.
             If CurValueName.QualityWeight <> 0 Then
                 If QualityResult.HasValue Then
-                    QualityWeightResult = CType(QualityResult.Value * CurValueName.QualityWeight, Single)
+                    QualityWeightResult = QualityResult.Value * CurValueName.QualityWeight
                     Tracing.TraceLog(TraceLevel.Verbose, "ValueName " & CurValueName.ValueName & " quality weight " & QualityWeightResult.ToString)
                     QualityWeightSum += QualityWeightResult.Value
                 End If
@@ -237,7 +237,7 @@ Public Class Calculator
             ' Empty or non-numeric stored values leave Value as Nothing, so a stored string never
             ' reaches a formula as text.
             If Double.TryParse(TmpVal, NumberValue) Then
-                Value = CType(NumberValue, Double)
+                Value = NumberValue
             End If
 
         Catch ex As Exception

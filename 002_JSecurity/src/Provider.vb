@@ -290,7 +290,7 @@ Public MustInherit Class Provider
                 Next
                 MinCount = len
 
-                Dim stringdata As String = nodes.Current.Value.ToString
+                Dim stringdata As String = nodes.Current.Value
                 Dim rules As String = Dr("Rules").ToString
                 Dim value As String = ApplyRules(stringdata, rules)
                 If value <> "" Then
