@@ -81,7 +81,7 @@ Public Class Main
     Private Sub CheckCommandLine()
         Dim sCommand As String
         Dim strArray() As String
-        Dim strDelimeteter As String = " "
+        Dim strDelimiter As String = " "
 
         TraceLog(TraceLevel.Info)
 
@@ -89,7 +89,7 @@ Public Class Main
         sCommand = Microsoft.VisualBasic.Command()
         ' Splitting an empty command line gives one empty element, not zero, so it simply
         ' matches neither option. Only the first token is checked, ignoring case.
-        strArray = sCommand.Split(strDelimeteter.ToCharArray)
+        strArray = sCommand.Split(strDelimiter.ToCharArray)
 
         If strArray.Length = 0 Then
         ElseIf strArray(0).ToUpper = "/REFRESH" Or _

@@ -10,7 +10,7 @@ Public Class MassLoad
 
         Dim existingSymbols As List(Of String) = JSecurity.Security.GetAllSymbols
         Dim co As Integer
-        Dim state As String
+        Dim NewSymbol As String
         Dim Delim() As Char = {" "c, ","c, ":"c, ";"c, ControlChars.Cr, ControlChars.Lf, ControlChars.Tab, "'"c, ControlChars.Quote}
         ' Consecutive delimiters, such as a Cr followed by an Lf, produce empty entries; the
         ' length check below drops them.
@@ -30,16 +30,16 @@ Public Class MassLoad
         Next Symbol
 
 
-        For Each state In SymbolList
+        For Each NewSymbol In SymbolList
             co += 1
             StatusStrip.Items.Item(0).Text = "Loading (" & co & " of " & SymbolList.Count & ") "
             StatusStrip.Refresh()
 
-            txtStatus.AppendText("Loading " & state & ControlChars.Tab)
+            txtStatus.AppendText("Loading " & NewSymbol & ControlChars.Tab)
             txtStatus.Select(txtStatus.Text.Length, 0)
             txtStatus.ScrollToCaret()
             txtStatus.Refresh()
-            sec = JSecurity.Security.GetSecurity(state)
+            sec = JSecurity.Security.GetSecurity(NewSymbol)
             sec.RefreshValues()
             Rank = sec.Values.Value("SecurityRank", True)
             ' A stock without a rank counts as 0, so it is not kept.
@@ -59,7 +59,7 @@ Public Class MassLoad
             ' DoEvents calls.
             Application.DoEvents()
 
-        Next state
+        Next NewSymbol
         StatusStrip.Items.Item(0).Text = "Load Complete, Added " & Added & " new securities"
         Me.Cursor = Cursors.Default
     End Sub

@@ -105,8 +105,8 @@ Public Class ProviderRefresh
 
                 If sec.Errors.Count > 0 Then
                     LogLine("Errors loading " & symbol & vbCrLf)
-                    For Each propertyname As String In sec.Errors
-                        LogLine("   " & propertyname & vbCrLf)
+                    For Each errorMessage As String In sec.Errors
+                        LogLine("   " & errorMessage & vbCrLf)
                     Next
                 End If
 

@@ -87,10 +87,10 @@ Public Class ValueGrid
             If _Security.Values.HaveOverRide(ValueName.ValueName) = True Then
                 dataRow.Item("OverRide") = "X"
             End If
-            Dim Quality As Single? = _Security.Values.QualityWeight(ValueName.ValueName)
-            If Quality.HasValue Then
+            Dim Weight As Single? = _Security.Values.QualityWeight(ValueName.ValueName)
+            If Weight.HasValue Then
                 ' Weight is scaled by 50 and shown without decimals, e.g. 0.4 gives "20".
-                dataRow.Item("QualityWeight") = String.Format("{0:N0}", 50 * Quality.Value)
+                dataRow.Item("QualityWeight") = String.Format("{0:N0}", 50 * Weight.Value)
             Else
                 dataRow.Item("QualityWeight") = ""
             End If

@@ -125,13 +125,11 @@ Public Class Security
 
             ' A stock exists only as its rows in SecurityValues, so deleting them removes it from
             ' every symbol list.
-            Dim InsertSQL As String = "DELETE FROM SecurityValues WHERE Symbol = @Symbol "
-            Dim InsertCmd As New OleDbCommand(InsertSQL, DB)
+            Dim DeleteSQL As String = "DELETE FROM SecurityValues WHERE Symbol = @Symbol "
+            Dim DeleteCmd As New OleDbCommand(DeleteSQL, DB)
 
-            ' OleDb binds parameters by position, not by name, so this single value fills the one
-            ' placeholder.
-            InsertCmd.Parameters.AddWithValue("@Sybmol", Symbol)
-            InsertCmd.ExecuteNonQuery()
+            DeleteCmd.Parameters.AddWithValue("@Symbol", Symbol)
+            DeleteCmd.ExecuteNonQuery()
         Catch ex As Exception
             Tracing.TraceLog(TraceLevel.Error, "Error deleting security, " & ex.Message)
             Throw
